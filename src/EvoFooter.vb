@@ -12,7 +12,7 @@ Public Class EvoFooter
 
     Dim _M1 As String = ""
     Dim _M2 As String = ""
-    Dim _MID As Integer
+    Dim _MID As Integer = -1
     Dim _site As String = ""
 
     <Bindable(True), Category("Behavior"), DefaultValue("")> _
@@ -34,8 +34,7 @@ Public Class EvoFooter
         End Set
     End Property
     ''' <summary>
-    ''' DefaultValue only affects the designer and serialization; the field itself starts at 0, so
-    ''' an unset MID highlights the Demos row.
+    ''' Starts at its DefaultValue, -1, so an unset MID highlights no row.
     ''' </summary>
     <Bindable(True), Category("Behavior"), DefaultValue(-1)> _
     Property MID() As Integer
