@@ -58,17 +58,17 @@ Public Class EvoFooter
     Protected Overrides Sub Render(ByVal output As HtmlTextWriter)
         ' M1 must not be Nothing, because StartsWith would then throw; the field's initial empty
         ' string maps to "evolutility".
-        Dim _category As String = _M1
+        Dim category As String
         ' StartsWith is case-sensitive, so "Dream..." falls through to the evolutility layout.
         If _M1.StartsWith("dream") Then
-            _category = "obbeto"
+            category = "obbeto"
         ElseIf _M1.StartsWith("evodico") Then
-            _category = "evodico"
+            category = "evodico"
         Else
-            _category = "evolutility"
+            category = "evolutility"
         End If
 
-        Select Case _category
+        Select Case category
 
             Case "obbeto"
                 output.Write("<br><hr><div class=""foot"" ><a href=""zprivacy.aspx"">Privacy Notice</a> | <a href=""company.aspx"">About Us</a> | <a href=""contact.aspx"">Contact Us</a> | &#169; 2003-2007 Obbeto.com | Powered by <a href=""http://www.evolutility.example"" target=""1"">Evolutility</a></div>")
